@@ -1,22 +1,22 @@
-Imports ISH.ISH2DEngine
+Imports TORTERIO.TORTERIO2DEngine
 
 ''' <summary>
 ''' Value type, so assigning it copies the fields. New FoundObject() leaves every field Nothing.
 ''' </summary>
 Public Structure FoundObject
-    Private m_Base As ISHGraphObjects.ISHGBase
+    Private m_Base As TORTERIOGraphObjects.ISHGBase
     Private m_Value As String
     Private m_Value2 As String
-    Private m_RootVal As ISH.PropertyValue
+    Private m_RootVal As TORTERIO.PropertyValue
     ''' <summary>
     ''' Leaves Value2 as Nothing, so readers of Value2 must allow for that.
     ''' </summary>
-    Public Sub New(ByVal tBase As ISHGraphObjects.ISHGBase, ByVal RootVal As ISH.PropertyValue, ByVal tValue As String)
+    Public Sub New(ByVal tBase As TORTERIOGraphObjects.ISHGBase, ByVal RootVal As TORTERIO.PropertyValue, ByVal tValue As String)
         m_Base = tBase
         m_Value = tValue
         m_RootVal = RootVal
     End Sub
-    Public Sub New(ByVal tBase As ISHGraphObjects.ISHGBase, ByVal RootVal As ISH.PropertyValue, ByVal tValue As String, ByVal Value2 As String)
+    Public Sub New(ByVal tBase As TORTERIOGraphObjects.ISHGBase, ByVal RootVal As TORTERIO.PropertyValue, ByVal tValue As String, ByVal Value2 As String)
         m_Base = tBase
         m_RootVal = RootVal
         m_Value = tValue
@@ -25,7 +25,7 @@ Public Structure FoundObject
     ''' <summary>
     ''' Fields are set only in the constructors, so the values never change after creation.
     ''' </summary>
-    Public ReadOnly Property Base As ISHGraphObjects.ISHGBase
+    Public ReadOnly Property Base As TORTERIOGraphObjects.ISHGBase
         Get
             Return m_Base
         End Get
@@ -40,7 +40,7 @@ Public Structure FoundObject
             Return m_Value2
         End Get
     End Property
-    Public ReadOnly Property RootValue As ISH.PropertyValue
+    Public ReadOnly Property RootValue As TORTERIO.PropertyValue
         Get
             Return m_RootVal
         End Get

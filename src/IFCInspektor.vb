@@ -111,7 +111,7 @@ Public Class IFCInspektor
     End Sub
 
     Private Sub cmdHelp_Click(sender As Object, e As EventArgs) Handles cmdHelp.Click
-
+        PlugInManager.ShowHelp(Me, hlp.HelpNamespace)
     End Sub
 
 

@@ -165,6 +165,7 @@ Public Class PropertySearch
 
             Dim drAll As DataRow = m_Properties.NewRow
             drAll.Item("PropertyDisplayName") = "Alle Eigenschaften"
+            drAll.Item("Display") = "Alle Eigenschaften"
             drAll.Item("Category") = "Alle Eigenschaften"
             ' "___ALL" is the value cmdSearch_Click tests for to search every property of the
             ' category, so the two must stay identical.
@@ -174,6 +175,7 @@ Public Class PropertySearch
 
             drAll = m_Properties.NewRow
             drAll.Item("PropertyDisplayName") = "Bitte wählen..."
+            drAll.Item("Display") = "Bitte wählen..."
             drAll.Item("Category") = "Bitte wählen..."
             ' This value makes cmbProperties_SelectedValueChanged disable the value box and the
             ' search button.
