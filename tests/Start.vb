@@ -17,6 +17,7 @@ Public Module Start
         For Each window As Form In Application.OpenForms.Cast(Of Form).ToList()
             window.Dispose()
         Next
+        GarlaRen.Sorter.ColumnuIndex = 1 ' shared by the panels: as at the program's start
         Host.LoadDrawing(If(drawing, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample.txt")))
         Host.LoadSettings()
         Dim windows As List(Of Form) = Host.OpenPlugIns(GetType(GarlaRen.PropertySearch).Assembly)
@@ -47,6 +48,34 @@ Public Module Start
         End Try
         Return output.ToString()
     End Function
+
+    ''' <summary>
+    ''' Runs the action and answers the modal dialog that it opens.
+    ''' </summary>
+    Public Sub AnswerDialog(action As Action, answer As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                                   If dialog IsNot Nothing Then
+                                       timer.Stop()
+                                       answer(dialog)
+                                   End If
+                               End Sub
+        timer.Start()
+        action()
+        timer.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a grid cell with the mouse.
+    ''' </summary>
+    Public Sub ClickCell(grid As DataGridView, column As Integer, row As Integer)
+        Dim cell As Rectangle = grid.GetCellDisplayRectangle(column, row, False)
+        Dim args As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        Raise(grid, "OnMouseDown", args)
+        Raise(grid, "OnMouseUp", args)
+        Raise(grid, "OnMouseClick", args)
+    End Sub
 
     ''' <summary>
     ''' Calls a control's protected On... method, as a user's mouse or keyboard would.
