@@ -32,6 +32,8 @@ Public Class IFCInspektorTests
         Dim panel As IFCInspektor = Open(Of IFCInspektor)()
         Assert.Equal(GarlaRen.My.Resources.Ifc16.ToBitmap().GetPixel(8, 8), panel.ParentForm.Icon.ToBitmap().GetPixel(8, 8))
         Assert.NotEqual(New Form().Icon.ToBitmap().GetPixel(8, 8), panel.ParentForm.Icon.ToBitmap().GetPixel(8, 8))
+        Assert.Equal("IFC Inspektor", panel.ParentForm.Text)
+        Assert.Equal({"Elemente", "Klassen", "Stile"}, panel.tabcMain.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
         Assert.Equal(10, panel.dgvIfcElements.Rows.Count)
 
         Viewer().Elements.Add("0new", New TORTERIOIfcElement With {.GlobalId = "0new", .IfcClass = "IfcSlab", .FriendlyName = "Decke"})

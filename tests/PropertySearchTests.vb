@@ -37,6 +37,7 @@ Public Class PropertySearchTests
         Dim panel As PropertySearch = Open(Of PropertySearch)()
         Assert.Equal(GarlaRen.My.Resources.PlugInIcon.GetPixel(8, 8), panel.ParentForm.Icon.ToBitmap().GetPixel(8, 8))
         Assert.NotEqual(New Form().Icon.ToBitmap().GetPixel(8, 8), panel.ParentForm.Icon.ToBitmap().GetPixel(8, 8))
+        Assert.Equal("Eigenschaften Suchen", panel.ParentForm.Text)
         Assert.Equal("Eigenschaftensuche", panel.tabcMain.SelectedTab.Text)
     End Sub
 

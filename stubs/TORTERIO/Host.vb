@@ -21,10 +21,6 @@ Public Module Host
         LoadDrawing(args(1))
         LoadSettings()
         Dim windows As List(Of Form) = OpenPlugIns(Assembly.LoadFrom(args(0)))
-        If windows.Count = 0 Then
-            Console.Error.WriteLine("No plug-in found in " & args(0))
-            Return 1
-        End If
         For Each arg As String In args.Skip(2)
             Dim pair As String() = arg.Split({"="c}, 2)
             SessionService.Set(pair(0), pair.Last)
