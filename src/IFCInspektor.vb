@@ -39,6 +39,9 @@ Public Class IFCInspektor
     ''' does not push it back.
     ''' </summary>
     Private m_AllowChanges As Boolean = True
+    ' The handlers this panel gave the viewer, so that a reload replaces them instead of adding more.
+    Private m_ModelLoadedHandler As EventHandler
+    Private m_SelectionChangedHandler As EventHandler
 
     Public Sub New()
         InitializeComponent()
@@ -90,10 +93,12 @@ Public Class IFCInspektor
         ' Add Handler For Load Model
         If XMLDoc.CurrentXMLDoc?.GraphDoc?.IfcViewer IsNot Nothing Then
             ' Rebuilds the element list each time the viewer reports a loaded model.
-            AddHandler XMLDoc.CurrentXMLDoc.GraphDoc.IfcViewer.ModelLoaded, Sub(s As Object, e As EventArgs)
-                                                                                ' Load List if IFC-Elements...
-                                                                                LoadIfcElements(XMLDoc.CurrentXMLDoc.GraphDoc.IfcViewer)
-                                                                            End Sub
+            RemoveHandler XMLDoc.CurrentXMLDoc.GraphDoc.IfcViewer.ModelLoaded, m_ModelLoadedHandler
+            m_ModelLoadedHandler = Sub(s As Object, e As EventArgs)
+                                       ' Load List if IFC-Elements...
+                                       LoadIfcElements(XMLDoc.CurrentXMLDoc.GraphDoc.IfcViewer)
+                                   End Sub
+            AddHandler XMLDoc.CurrentXMLDoc.GraphDoc.IfcViewer.ModelLoaded, m_ModelLoadedHandler
         End If
 
     End Sub
@@ -225,42 +230,47 @@ Public Class IFCInspektor
             dgvIfcElements.DataSource = rawView.ToTable
 
             ' AddHandler Changes of selections in graphical view
-            AddHandler ifcViewer.SelectionChanged, Sub(s As Object, ea As EventArgs)
-                                                       If m_AllowChanges Then
-                                                           If ifcViewer.SelectedElements.Count > 0 Then
-                                                               ' Blocked while grid rows are selected here, so
-                                                               ' dgvIfcElements_SelectionChanged does not send the
-                                                               ' same selection back to the viewer.
-                                                               m_AllowChanges = False
+            ' The handler of an earlier load is replaced, not joined by another.
+            RemoveHandler ifcViewer.SelectionChanged, m_SelectionChangedHandler
+            m_SelectionChangedHandler = Sub(s As Object, ea As EventArgs)
+                                            If m_AllowChanges Then
+                                                If ifcViewer.SelectedElements.Count > 0 Then
+                                                    ' Blocked while grid rows are selected here, so
+                                                    ' dgvIfcElements_SelectionChanged does not send the
+                                                    ' same selection back to the viewer.
+                                                    m_AllowChanges = False
 
-                                                               For Each ifcElement In ifcViewer.SelectedElements
+                                                    For Each ifcElement In ifcViewer.SelectedElements
 
-                                                                   ' Change In List...
-                                                                   For Each r As DataGridViewRow In dgvIfcElements.Rows
-                                                                       If CType(r.DataBoundItem, DataRowView)("GlobalID") = ifcElement.GlobalId Then
-                                                                           ' Activate Selected Row
-                                                                           r.Selected = True
+                                                        ' Change In List...
+                                                        For Each r As DataGridViewRow In dgvIfcElements.Rows
+                                                            If CType(r.DataBoundItem, DataRowView)("GlobalID") = ifcElement.GlobalId Then
+                                                                ' Activate Selected Row
+                                                                r.Selected = True
 
-                                                                           ' Load Properties of selected Element
-                                                                           LoadIfcProperties(CType(r.DataBoundItem, DataRowView).Row)
-                                                                       Else
-                                                                           r.Selected = False
-                                                                       End If
+                                                                ' Load Properties of selected Element
+                                                                LoadIfcProperties(CType(r.DataBoundItem, DataRowView).Row)
+                                                            ElseIf ifcElement Is ifcViewer.SelectedElements(0) Then
+                                                                ' Other rows are cleared on the first element's pass only, so the rows
+                                                                ' of the later elements keep those selected before them.
+                                                                r.Selected = False
+                                                            End If
 
-                                                                   Next
+                                                        Next
 
-                                                               Next
+                                                    Next
 
-                                                               ' Display if multiple rows are selected...
-                                                               If dgvIfcElements.SelectedRows.Count > 0 Then
-                                                                   ' Scrolls so that the first selected row is shown.
-                                                                   dgvIfcElements.FirstDisplayedScrollingRowIndex = dgvIfcElements.SelectedRows(0).Index
-                                                               End If
+                                                    ' Display if multiple rows are selected...
+                                                    If dgvIfcElements.SelectedRows.Count > 0 Then
+                                                        ' Scrolls so that the first selected row is shown.
+                                                        dgvIfcElements.FirstDisplayedScrollingRowIndex = dgvIfcElements.SelectedRows(0).Index
+                                                    End If
 
-                                                               m_AllowChanges = True
-                                                           End If
-                                                       End If
-                                                   End Sub
+                                                    m_AllowChanges = True
+                                                End If
+                                            End If
+                                        End Sub
+            AddHandler ifcViewer.SelectionChanged, m_SelectionChangedHandler
 
             FillStyles(ifcViewer)
 
@@ -341,7 +351,7 @@ Public Class IFCInspektor
 
                 Dim cbCell As DataGridViewCheckBoxCell = dgvIfcElements.Rows(e.RowIndex).Cells(e.ColumnIndex)
 
-                Dim ifcElement As TORTERIOIfcElement = CType(dgvIfcElements.SelectedRows(0).DataBoundItem.Row, DataRow)("IfcElement")
+                Dim ifcElement As TORTERIOIfcElement = CType(dgvIfcElements.Rows(e.RowIndex).DataBoundItem.Row, DataRow)("IfcElement")
 
                 If ifcElement IsNot Nothing Then
 
@@ -689,6 +699,7 @@ Public Class IFCInspektor
 
         Catch ex As Exception
 
+            ShowError(GetType(PropertySearch), "Fehler beim Schalten des IFC-Elementes.", ex)
 
         End Try
 
@@ -827,6 +838,9 @@ Public Class IFCInspektor
         Try
             If e.RowIndex >= 0 AndAlso e.ColumnIndex = colIfcClassVisible.Index Then
 
+                ' The click has only changed the cell's edit; committing it writes the row that
+                ' RefreshExcludedIfcClasses reads.
+                dgvIfcClasses.CommitEdit(DataGridViewDataErrorContexts.Commit)
                 RefreshExcludedIfcClasses()
 
             End If
@@ -927,7 +941,7 @@ Public Class IFCInspektor
                 Dim colorProperty As String = CType(SessionService.Get("PropertyColor_SetColorProperty"), String)
                 Dim collectedData As Dictionary(Of String, Dictionary(Of String, PropertyValue)) = PlugInManager.QueryInformation("CollectedData", "GarlaRen.DRARALIODataCollector", "color")
 
-                If colorProperty <> String.Empty Then
+                If colorProperty <> String.Empty AndAlso collectedData IsNot Nothing Then
 
                     If gDoc IsNot Nothing Then
 
@@ -966,10 +980,9 @@ Public Class IFCInspektor
                                 For Each category As PropertyValue In categoriesOfLayer.Values
                                     For Each selectedCategoryTuple As Tuple(Of String, String) In lstSelectedCategories
 
-                                        ' Only the second half of each entry, the property name,
-                                        ' is compared. The category half is stored but never
-                                        ' matched.
-                                        If category.Name = selectedCategoryTuple.Item2 Then
+                                        ' Both halves of the entry must match: the category and
+                                        ' the property name.
+                                        If category.Category = selectedCategoryTuple.Item1 AndAlso category.Name = selectedCategoryTuple.Item2 Then
 
                                             ' Check First if ifcElement with same GlobalId exists
                                             If globalIdDict.ContainsKey(key) Then
@@ -1009,7 +1022,9 @@ Public Class IFCInspektor
 
                                 For Each elementId As Integer In colorDict(c)
 
-                                    ifcViewer.ElementIfcStyles.Add(elementId, ifcStyle)
+                                    ' An element that matches several entries keeps the style of
+                                    ' the last colour.
+                                    ifcViewer.ElementIfcStyles(elementId) = ifcStyle
 
                                 Next
 

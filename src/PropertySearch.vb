@@ -260,13 +260,13 @@ Public Class PropertySearch
             ' Values are gathered from the elements of the current drawing, looked up by RKVId and
             ' by Name. The hashtable keeps each value once across both lookups.
             For Each TORTERIOEl As ISHGBase In TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
-                If m_CollectedData.ContainsKey(TORTERIOEl.RKVId) Then
+                If TORTERIOEl.RKVId IsNot Nothing AndAlso m_CollectedData.ContainsKey(TORTERIOEl.RKVId) Then
                     Dim PropValue As String = Nothing
 
                     Dim Props As Dictionary(Of String, TORTERIO.PropertyValue) = m_CollectedData(TORTERIOEl.RKVId)
                     If cmbProperties.SelectedValue <> "__ALL" AndAlso Props.ContainsKey(cmbProperties.SelectedValue) Then
                         PropValue = Props(cmbProperties.SelectedValue).Value
-                        If Not ht.ContainsKey(PropValue) Then
+                        If PropValue IsNot Nothing AndAlso Not ht.ContainsKey(PropValue) Then
                             cmbValue.Items.Add(PropValue)
                             ht.Add(PropValue, Nothing)
                         End If
@@ -626,7 +626,7 @@ Public Class PropertySearch
             TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.DeselectObjects()
             TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.BeginSelectTransaction()
             ' Only the list rows the user selected are marked, not every found object.
-            If m_FoundObjects.Count > 0 Then
+            If m_FoundObjects IsNot Nothing AndAlso m_FoundObjects.Count > 0 Then
                 Dim tmpSelectMode As ISHGDocument.SelectionModeEnum = TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SelectionMode
                 TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SelectionMode = ISHGDocument.SelectionModeEnum.AddToSelection
                 For Each FoundObj As ListViewItem In lstFound.SelectedItems

@@ -81,6 +81,9 @@ Public Class IFCInspektorTests
         Viewer().SelectElement(Viewer().Elements("2Xc7mM8Fz0rQ9pT1aBcD01"), False)
         Assert.Equal({RowIndex(panel, "Tür 1")}, panel.dgvIfcElements.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index))
         Assert.Equal({"T30"}, Column(panel.dgvIfcProperties, "Value"))
+        ' A second element added in the viewer keeps the first row selected.
+        Viewer().SelectElement(Viewer().Elements("1hOSvn6df7F8_7GcBWlR02"), True)
+        Assert.Equal({RowIndex(panel, "Tür 1"), RowIndex(panel, "Wand Ost")}, panel.dgvIfcElements.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index).OrderBy(Function(i) i))
 
         panel.cbSelectionSync.Checked = True
         Assert.True(Viewer().SyncSelection)
@@ -181,7 +184,6 @@ Public Class IFCInspektorTests
         Dim grid As DataGridView = panel.dgvIfcClasses
         Dim names As String() = Column(grid, "Name")
         ClickCell(grid, panel.colIfcClassVisible.Index, Array.IndexOf(names, "IfcSpace"))
-        grid.EndEdit() ' as leaving the grid for the button does
         Dim output As String = HostOutput(Sub() panel.cmdIfcRefreshView.PerformClick())
         Assert.Contains("excluded classes [IfcSpace]", output)
 
@@ -209,6 +211,24 @@ Public Class IFCInspektorTests
 
         SessionService.Set("PropertyColor_SetColoringOnOff", "False")
         Assert.Empty(Viewer().ElementIfcStyles)
+
+        ' A wall that matches both entries takes the style of its last colour.
+        SessionService.Set("PropertyColor_SetColorProperty", "Wand;Material||Wand;Breite")
+        output = HostOutput(Sub() SessionService.Set("PropertyColor_SetColoringOnOff", "True"))
+        Assert.Contains("element colours [20=0,128,0, 22=0,128,0, 21=0,0,255]", output)
+    End Sub
+
+    <Fact>
+    Public Sub ColouringTakesTheNamedCategoryOnlyAndNothingWithoutCollectedValues()
+        Open(Of IFCInspektor)(Drawing("object|W|RKV-W|GW", "object|T|RKV-T|GT", "value|W|Wand|Breite|Breite|24|-65536",
+                                      "value|T|Tür|Breite|Breite|88|-16776961", "ifc|GW|IfcWall|Wand|||20", "ifc|GT|IfcDoor|Tür|||30"))
+        SessionService.Set("PropertyColor_SetColorProperty", "Wand;Breite")
+        SessionService.Set("PropertyColor_SetColoringOnOff", "True")
+        Assert.Equal({20}, Viewer().ElementIfcStyles.Keys)
+
+        Open(Of IFCInspektor)(Drawing("object|W|RKV-W|GW", "ifc|GW|IfcWall|Wand|||20"))
+        Dim output As String = HostOutput(Sub() SessionService.Set("PropertyColor_SetColoringOnOff", "True"))
+        Assert.Contains("element colours []", output)
     End Sub
 
     <Fact>
