@@ -664,7 +664,7 @@ Public Class PropertySearch
     Private Sub lstFound_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstFound.ColumnClick
         ' Clicking the column already sorted toggles between ascending and descending. Clicking a
         ' new column keeps the current direction.
-        Sorter.ColumnuIndex = e.Column
+        Sorter.ColumnIndex = e.Column
         If m_SortedCol = e.Column Then
             If lstFound.Sorting = SortOrder.Ascending Then
                 lstFound.Sorting = SortOrder.Descending

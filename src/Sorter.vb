@@ -10,7 +10,7 @@ Public Class Sorter
     ''' Shared, so setting it affects every Sorter at once. The default 1 selects the first subitem,
     ''' since index 0 is the item's own text.
     ''' </summary>
-    Public Shared ColumnuIndex As Int32 = 1
+    Public Shared ColumnIndex As Int32 = 1
 
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Int32 Implements IComparer.Compare
         Dim lResult As Integer
@@ -25,11 +25,11 @@ Public Class Sorter
 
         ' Compares as text, so "10" sorts before "9". Any Sorting other than Ascending, including
         ' None, reverses the order.
-        If CStr(lItemX.SubItems(ColumnuIndex).Text) > CStr(lItemY.SubItems(ColumnuIndex).Text) Then
+        If lItemX.SubItems(ColumnIndex).Text > lItemY.SubItems(ColumnIndex).Text Then
             lResult = CType(IIf(lSO = SortOrder.Ascending, 1, -1), Integer)
-        ElseIf CStr(lItemX.SubItems(ColumnuIndex).Text) < CStr(lItemY.SubItems(ColumnuIndex).Text) Then
+        ElseIf lItemX.SubItems(ColumnIndex).Text < lItemY.SubItems(ColumnIndex).Text Then
             lResult = CType(IIf(lSO = SortOrder.Ascending, -1, 1), Integer)
-        ElseIf CStr(lItemX.SubItems(ColumnuIndex).Text) = CStr(lItemY.SubItems(ColumnuIndex).Text) Then
+        ElseIf lItemX.SubItems(ColumnIndex).Text = lItemY.SubItems(ColumnIndex).Text Then
             lResult = 0
         End If
 

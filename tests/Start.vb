@@ -17,7 +17,7 @@ Public Module Start
         For Each window As Form In Application.OpenForms.Cast(Of Form).ToList()
             window.Dispose()
         Next
-        GarlaRen.Sorter.ColumnuIndex = 1 ' shared by the panels: as at the program's start
+        GarlaRen.Sorter.ColumnIndex = 1 ' shared by the panels: as at the program's start
         Host.LoadDrawing(If(drawing, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample.txt")))
         Host.LoadSettings()
         Dim windows As List(Of Form) = Host.OpenPlugIns(GetType(GarlaRen.PropertySearch).Assembly)
