@@ -48,7 +48,7 @@ Public Class IFCInspektor
         hlp.InitializeHelpNamespaceFromType(GetType(PropertySearch))
     End Sub
 
-    Private Sub PropertyColoring_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub IFCInspektor_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' set form icon
         ParentForm.Icon = My.Resources.Ifc16
 

@@ -58,7 +58,7 @@ Public Class PropertySearch
 
     End Sub
 
-    Private Sub PropertyColoring_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub PropertySearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The form icon is made from the plug-in bitmap's handle each time the panel loads.
         ParentForm.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
         Call XMLDocChanged(TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc)
@@ -193,7 +193,7 @@ Public Class PropertySearch
         End If
     End Sub
 
-    Private Sub cmdCategory2_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCategory2.SelectedValueChanged
+    Private Sub cmbCategory2_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCategory2.SelectedValueChanged
         FillPropertiesCombo(cmbCategory2, cmbProperty2)
     End Sub
 
@@ -587,7 +587,7 @@ Public Class PropertySearch
         CompareBoolean = bPass
     End Function
 
-    Private Sub PropertyColoring_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub PropertySearch_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' The help button is positioned from Panel1's width, 35 pixels in from its right edge.
         cmdHelp.Left = Panel1.Width - 35
         cmdHelp.Top = 9
