@@ -45,7 +45,7 @@ Partial Class IFCInspektor
         Me.dgvIfcProperties = New System.Windows.Forms.DataGridView()
         Me.colCategory = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colPropName = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.coProplValue = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.colPropValue = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colPropFill = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.tabIfcClasses = New System.Windows.Forms.TabPage()
         Me.cmdIfcRefreshView = New System.Windows.Forms.Button()
@@ -305,7 +305,7 @@ Partial Class IFCInspektor
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.dgvIfcProperties.BackgroundColor = System.Drawing.Color.White
         Me.dgvIfcProperties.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgvIfcProperties.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colCategory, Me.colPropName, Me.coProplValue, Me.colPropFill})
+        Me.dgvIfcProperties.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colCategory, Me.colPropName, Me.colPropValue, Me.colPropFill})
         Me.dgvIfcProperties.Location = New System.Drawing.Point(0, 31)
         Me.dgvIfcProperties.Name = "dgvIfcProperties"
         Me.dgvIfcProperties.ReadOnly = True
@@ -330,13 +330,13 @@ Partial Class IFCInspektor
         Me.colPropName.ReadOnly = True
         Me.colPropName.Width = 150
         '
-        'coProplValue
+        'colPropValue
         '
-        Me.coProplValue.DataPropertyName = "Value"
-        Me.coProplValue.HeaderText = "Wert"
-        Me.coProplValue.Name = "coProplValue"
-        Me.coProplValue.ReadOnly = True
-        Me.coProplValue.Width = 150
+        Me.colPropValue.DataPropertyName = "Value"
+        Me.colPropValue.HeaderText = "Wert"
+        Me.colPropValue.Name = "colPropValue"
+        Me.colPropValue.ReadOnly = True
+        Me.colPropValue.Width = 150
         '
         'colPropFill
         '
@@ -620,7 +620,7 @@ Partial Class IFCInspektor
     Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
     Friend WithEvents colCategory As DataGridViewTextBoxColumn
     Friend WithEvents colPropName As DataGridViewTextBoxColumn
-    Friend WithEvents coProplValue As DataGridViewTextBoxColumn
+    Friend WithEvents colPropValue As DataGridViewTextBoxColumn
     Friend WithEvents colPropFill As DataGridViewTextBoxColumn
     Friend WithEvents cbShowSpaces As CheckBox
     Friend WithEvents cmsIfcElements As ContextMenuStrip
