@@ -861,15 +861,15 @@ Public Class IFCInspektor
 
         For Each dr As DataRow In dt.Rows
 
-            Dim ICT = dr("type")
+            Dim ifcClassType = dr("type")
 
             If Not dr("visible") Then
 
-                If Not ifcViewer.ExcludedIfcClasses.Contains(ICT) Then ifcViewer.ExcludedIfcClasses.Add(ICT)
+                If Not ifcViewer.ExcludedIfcClasses.Contains(ifcClassType) Then ifcViewer.ExcludedIfcClasses.Add(ifcClassType)
 
             Else
 
-                If ifcViewer.ExcludedIfcClasses.Contains(ICT) Then ifcViewer.ExcludedIfcClasses.Remove(ICT)
+                If ifcViewer.ExcludedIfcClasses.Contains(ifcClassType) Then ifcViewer.ExcludedIfcClasses.Remove(ifcClassType)
 
             End If
 
@@ -1051,7 +1051,7 @@ Public Class IFCInspektor
 
         Dim result As New Dictionary(Of String, Tuple(Of String, ISHGBase))
 
-        For Each go As ISHGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
+        For Each go As ISHGBase In graphDoc.GraphObjects
 
             Dim gn As TORTERIOGraphNode = CType(go.AttachedObjects, TORTERIOGraphNode)
 
