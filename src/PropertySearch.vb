@@ -298,18 +298,13 @@ Public Class PropertySearch
     ''' </summary>
     Private Sub FillPropertiesCombo(ByVal cmbCat As ComboBox, ByVal cmbProp As ComboBox, Optional ByVal AlleProps As Boolean = False)
         If cmbCat.SelectedValue IsNot Nothing AndAlso cmbCat.SelectedValue <> String.Empty AndAlso cmbCat.SelectedValue <> "Bitte wählen..." Then
-            Dim mProp As System.Data.DataTable = Nothing
-            Dim mPropKey As Hashtable = Nothing
+            Dim mProp As New DataTable
+            Dim mPropKey As New Hashtable
 
-            mPropKey = New Hashtable
-            mProp = New DataTable
             mProp.Columns.Add("Category", GetType(String))
             mProp.Columns.Add("PropertyName", GetType(String))
             mProp.Columns.Add("PropertyDisplayName", GetType(String))
             mProp.Columns.Add("PropertySort", GetType(String))
-
-            mProp.Clear()
-            mPropKey.Clear()
 
             Dim cat As String = cmbCat.SelectedValue
 
